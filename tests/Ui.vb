@@ -1,0 +1,128 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's forms on one thread, as the program does, and answers its modal message
+''' boxes and file dialogs from a timer: a queued answer is "Yes", "No", "OK", "Cancel" or a
+''' path to type into a file dialog.
+''' </summary>
+Public Module Ui
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly Answers As New Queue(Of String)
+    Private ReadOnly Work As New BlockingCollection(Of Action)
+    Private UiThread As Thread
+    Private WithEvents Ticker As System.Windows.Forms.Timer
+    Private Failure As Exception
+
+    Public Sub Run(ByVal body As Action)
+        SyncLock Work
+            If UiThread Is Nothing Then
+                UiThread = New Thread(Sub()
+                                          For Each a As Action In Work.GetConsumingEnumerable()
+                                              a()
+                                          Next
+                                      End Sub)
+                UiThread.SetApartmentState(ApartmentState.STA)
+                UiThread.IsBackground = True
+                UiThread.Start()
+            End If
+        End SyncLock
+        Dim done As New ManualResetEventSlim()
+        Work.Add(Sub()
+                     Try
+                         Start()
+                         body()
+                     Catch ex As Exception
+                         Failure = ex
+                     Finally
+                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                             f.Dispose()
+                         Next
+                         done.Set()
+                     End Try
+                 End Sub)
+        done.Wait()
+        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString())
+    End Sub
+
+    Private Sub Start()
+        If Ticker Is Nothing Then
+            AddHandler Application.ThreadException, Sub(s, e) Failure = e.Exception
+            Ticker = New System.Windows.Forms.Timer With {.Interval = 30}
+            Ticker.Start()
+        End If
+        Failure = Nothing
+        Messages.Clear()
+        Answers.Clear()
+        For Each tmp As String In {"RegSupMenu.tmp", "RegUFileA.tmp", "RegSuper.tmp"}
+            File.Delete(Path.Combine(Application.StartupPath, tmp))
+        Next
+        Fm = "" : Fcalc = "" : KdataChange = 0
+    End Sub
+
+    Public Sub Answer(ByVal ParamArray a() As String)
+        For Each s As String In a
+            Answers.Enqueue(s)
+        Next
+    End Sub
+
+    Public Function Find(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Single()
+    End Function
+
+    Private Function Field(ByVal o As Object, ByVal name As String) As Object
+        Dim t = o.GetType()
+        While t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance) Is Nothing
+            t = t.BaseType
+        End While
+        Return t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(o)
+    End Function
+
+    Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse f.IsDisposed Then Continue For
+            Dim a As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(Field(f, "msgbox_text")))
+                f.DialogResult = [Enum].Parse(GetType(DialogResult), a)
+            ElseIf a = "Cancel" Then
+                CType(Field(Field(f, "owner"), "cancelButton"), Button).PerformClick()
+            Else
+                Dim d = Field(f, "owner")
+                CType(Field(d, "fileNameComboBox"), ComboBox).Text = a
+                CType(Field(d, "openSaveButton"), Button).PerformClick()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Writes a data file in the layout DfileOutU writes; rows hold X then Y.</summary>
+    Public Function DataFile(ByVal nx As Integer, ByVal rows As Single()()) As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "regsuper_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim p = Path.Combine(dir, "data.dat")
+        Using sw As New StreamWriter(p)
+            sw.WriteLine("プログラム名,RegSuper")
+            sw.WriteLine("試験データ")
+            sw.WriteLine("説明変数(X)の数, " & nx)
+            sw.WriteLine("特性値(Y)の数, " & (rows(0).Length - nx))
+            sw.WriteLine("データ組の数, " & rows.Length)
+            sw.WriteLine("＜組番号＞")
+            For i As Integer = 0 To rows.Length - 1
+                sw.WriteLine((i + 1) & ", " & String.Join(", ", rows(i).Select(Function(v) v.ToString("R", Globalization.CultureInfo.InvariantCulture))))
+            Next
+        End Using
+        Return p
+    End Function
+
+    ''' <summary>Opens the main menu as the program starts and reads a data file through it.</summary>
+    Public Function OpenWith(ByVal data As String) As RegSupMenu
+        Dim menu As New RegSupMenu()
+        menu.Show()
+        Answer(data)
+        menu.MenuFile0.PerformClick()
+        Return menu
+    End Function
+End Module
