@@ -45,7 +45,7 @@ Public Module Ui
                      End Try
                  End Sub)
         done.Wait()
-        If Failure IsNot Nothing Then Throw New Exception(Failure.ToString())
+        If Failure IsNot Nothing Then Throw New Exception(String.Join(" | ", Messages) & vbCrLf & Failure.ToString())
     End Sub
 
     Private Sub Start()
@@ -69,8 +69,13 @@ Public Module Ui
         Next
     End Sub
 
+    ''' <summary>The open forms of a type; under Mono a form closed in its Load stays listed, disposed.</summary>
+    Public Function Open(Of T As Form)() As List(Of T)
+        Return Application.OpenForms.OfType(Of T)().Where(Function(f) Not f.IsDisposed).ToList()
+    End Function
+
     Public Function Find(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().Single()
+        Return Open(Of T)().Single()
     End Function
 
     Private Function Field(ByVal o As Object, ByVal name As String) As Object
