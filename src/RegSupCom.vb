@@ -390,6 +390,10 @@ label2:
         guse = 0.0!
         For k = 1 To Nyuse 'k番目の目的関数
             id = Nsky(k)
+            ' This assigns the module-level Ntype before the constant term reads it, and the loop
+            ' leaves KindFact, It and Rjt holding the last term's values, so callers see them
+            ' changed after EvalCalc.
+            Ntype = Kyt(k)
             ' Be(k, 0, 4) is the constant term. For term i, field 1 is the kind, 2 the original
             ' variable number, 3 the exponent or second variable number, and 4 the coefficient.
             gy = Be(k, 0, 4)
@@ -411,9 +415,6 @@ label2:
                     Rjt = CType(Nrv(CType(Rjt, Integer)), Single)
                     xy = Xuse(CType(Rjt, Integer))
                 End If 'x(i), x(j)
-                ' This assigns the module-level Ntype, and the loop leaves KindFact, It and Rjt
-                ' holding the last term's values, so callers see them changed after EvalCalc.
-                Ntype = Kyt(k)
                 Call DataMake1(z, xx, xy, yy)
                 ' Only terms DataMake1 can form (z = 1) are added; a rejected term contributes
                 ' nothing.
