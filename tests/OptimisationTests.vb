@@ -1,6 +1,6 @@
 Public Class OptimisationTests
     ''' <summary>Fits Y1 additive and Y2 multiplicative, then opens the optimisation up to RegOpt6.</summary>
-    Private Shared Function ToRegOpt6() As RegOpt6
+    Private Shared Function ToRegOpt6(Optional ByVal otherR1 As String = Nothing) As RegOpt6
         Dim menu = Ui.OpenWith(Ui.DataFile(2, RegressionTests.Rows()))
         RegressionTests.Cal2(menu.MenuRegType0, "1")
         RegressionTests.Finish()
@@ -11,8 +11,9 @@ Public Class OptimisationTests
         calc.TextBox1.Text = Path.Combine(Path.GetDirectoryName(UFileA(1)), "opt.txt")
         calc.Button1.PerformClick()
         Ui.Find(Of RegOpt1)().Button1.PerformClick()
+        If otherR1 IsNot Nothing Then Ui.Find(Of RegOpt2)().TextBox1.Text = otherR1
         Ui.Find(Of RegOpt2)().Button1.PerformClick()
-        Return Ui.Find(Of RegOpt6)()
+        Return Ui.Open(Of RegOpt6)().SingleOrDefault()
     End Function
 
     ''' <summary>The evaluations the report lists, each as G then X(1), X(2), Y(1), Y(2).</summary>
@@ -47,6 +48,75 @@ Public Class OptimisationTests
                    Assert.Equal(2 + 3 * best(1) + 0.5 * best(2), best(3), 0)
                    Assert.InRange(best(4) / (2 * best(1) ^ 1.5 * best(2) ^ -0.5), 0.98, 1.02)
                    Assert.Contains("最適化計算が正常に終了しました。", Ui.Messages.Last())
+               End Sub)
+    End Sub
+    <Fact>
+    Public Sub MinimiseWithYLimits()
+        Ui.Run(Sub()
+                   Dim opt6 = ToRegOpt6()
+                   opt6.RadioButton2.PerformClick()
+                   opt6.Button1.PerformClick()
+                   opt6.Button1.PerformClick()
+                   opt6.RadioButton2.PerformClick()
+                   RegressionTests.Grid(opt6.DataGrid1, {New String() {"10", "40"}}, 1)
+                   opt6.Button1.PerformClick()
+                   Ui.Answer("No")
+                   opt6.Button1.PerformClick()
+                   Dim ev = Evaluations(Fcalc)
+                   Assert.True(ev.Last()(0) <= ev.First()(0))
+                   ' Unlimited, the least sum has Y1 near 6; the limit holds it at 10.
+                   Assert.InRange(ev.Last()(3), 9.9, 10.5)
+                   Assert.Contains("Y(1)    10  To   40", File.ReadAllText(Fcalc))
+                   Assert.Contains("(最小化）", File.ReadAllText(Fcalc))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EvaluationAtTypedPoint()
+        Ui.Run(Sub()
+                   Dim opt6 = ToRegOpt6()
+                   For k As Integer = 1 To 3
+                       opt6.Button1.PerformClick()
+                   Next
+                   Ui.Answer("Yes")
+                   opt6.Button1.PerformClick()
+                   Dim opt8 = Ui.Find(Of RegOpt8)()
+                   RegressionTests.Grid(opt8.DataGrid1, {New String() {"2"}, New String() {"4"}}, 1)
+                   opt8.Button1.PerformClick()
+                   opt8.Button2.PerformClick()
+                   Dim ev = Evaluations(Path.ChangeExtension(UFileA(1), ".pre"))
+                   Assert.Equal({2.0, 4.0}, {ev.Single()(1), ev.Single()(2)})
+                   Assert.Equal(10.0, ev.Single()(3), 0)
+                   Assert.Equal(2 * 2 ^ 1.5 / 2, ev.Single()(4), 0)
+                   Assert.Contains("［今回の評価値］", Ui.Messages.Last())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SubfileOfAnotherDataFileIsRefused()
+        Ui.Run(Sub()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, RegressionTests.Rows()))
+                   RegressionTests.Cal2(menu.MenuRegType0, "1")
+                   RegressionTests.Finish()
+                   Dim other = Path.ChangeExtension(UFileA(1), ".R1")
+                   Assert.Null(ToRegOpt6(other))
+                   Assert.Contains("入力データファイルが違います！", Ui.Messages.Last())
+                   Assert.Single(Ui.Open(Of RegOpt2)())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OneToTenYValues()
+        Ui.Run(Sub()
+                   Ui.OpenWith(Ui.DataFile(1, {Enumerable.Repeat(1.0!, 12).ToArray(), Enumerable.Repeat(2.0!, 12).ToArray()})).MenuOpt.PerformClick()
+                   Ui.Find(Of RegCalc)().Button1.PerformClick()
+                   Dim opt1 = Ui.Find(Of RegOpt1)()
+                   opt1.Button1.PerformClick()
+                   Assert.Equal("使用する特性値は１～１０個にしてください！", Ui.Messages.Last())
+                   RegressionTests.Grid(opt1.DataGrid1, Enumerable.Repeat(New String() {"0"}, 11).ToArray(), 1)
+                   opt1.Button1.PerformClick()
+                   Assert.Equal(2, Ui.Messages.Where(Function(m) m.StartsWith("使用する特性値は")).Count())
+                   Assert.Empty(Ui.Open(Of RegOpt2)())
                End Sub)
     End Sub
 End Class
