@@ -123,7 +123,7 @@ Public Class RegGDat3
         End If
         If Kxp > 0 Then
             If KindCalc = 4 Then
-                SwK.WriteLine("ﾊﾟﾗﾒｰﾀｰX" + LTrim(Str(jpara)))
+                SwK.WriteLine("ﾊﾟﾗﾒｰﾀｰX" + LTrim(Str(Kxp)))
                 st1 = "**"
                 ' The grid sweep left this value beyond the range, so it is reset before the
                 ' parameter values are listed.
@@ -133,17 +133,17 @@ Public Class RegGDat3
                     Xuse(jpara) += dmv
                 Next j
                 SwK.WriteLine(st1)
-                st1 = "説明変数X" + LTrim(Str(jrec))
+                st1 = "説明変数X" + LTrim(Str(Kxg))
                 st1 += "、各ﾊﾟﾗﾒｰﾀｰ値に対応する特性値Y" + LTrim(Str(Kyb)) + "データ"
                 SwK.WriteLine(st1)
 
             Else
                 st = "最小値、最大値、分割数"
-                st1 = "[X軸]説明変数X" + LTrim(Str(jrec))
+                st1 = "[X軸]説明変数X" + LTrim(Str(Kxg))
                 SwK.WriteLine(st1)
                 st1 = st + ",  " + Str(Xl(0)) + ",  " + Str(Xu(0)) + ",  " + Str(K5(0))
                 SwK.WriteLine(st1)
-                st1 = "[Y軸]説明変数X" + LTrim(Str(jpara))
+                st1 = "[Y軸]説明変数X" + LTrim(Str(Kxp))
                 SwK.WriteLine(st1)
                 st1 = st + ",  " + Str(Xl(1)) + ",  " + Str(Xu(1)) + ",  " + Str(K5(1))
                 SwK.WriteLine(st1)
@@ -160,7 +160,7 @@ Public Class RegGDat3
             End If
 
         Else
-            st1 = "説明変数X" + LTrim(Str(jrec))
+            st1 = "説明変数X" + LTrim(Str(Kxg))
             st1 += "、特性値Y" + LTrim(Str(Kyb)) + "データ"
             SwK.WriteLine(st1)
 
