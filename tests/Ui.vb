@@ -36,7 +36,7 @@ Public Module Ui
                          Start()
                          body()
                      Catch ex As Exception
-                         Failure = ex
+                         If Failure Is Nothing Then Failure = ex
                      Finally
                          For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                              f.Dispose()
@@ -44,13 +44,13 @@ Public Module Ui
                          done.Set()
                      End Try
                  End Sub)
-        done.Wait()
+        If Not done.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException(String.Join(" | ", Messages))
         If Failure IsNot Nothing Then Throw New Exception(String.Join(" | ", Messages) & vbCrLf & Failure.ToString())
     End Sub
 
     Private Sub Start()
         If Ticker Is Nothing Then
-            AddHandler Application.ThreadException, Sub(s, e) Failure = e.Exception
+            AddHandler Application.ThreadException, Sub(s, e) If Failure Is Nothing Then Failure = e.Exception
             Ticker = New System.Windows.Forms.Timer With {.Interval = 30}
             Ticker.Start()
         End If
@@ -89,16 +89,17 @@ Public Module Ui
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Modal OrElse Not f.Visible OrElse f.IsDisposed Then Continue For
-            Dim a As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")
-            If f.GetType().Name = "MessageBoxForm" Then
+            Dim box = f.GetType().Name = "MessageBoxForm"
+            Dim a As String = If(Answers.Count > 0, Answers.Dequeue(), If(box, "OK", "Cancel"))
+            If box Then
                 Messages.Add(CStr(Field(f, "msgbox_text")))
                 f.DialogResult = [Enum].Parse(GetType(DialogResult), a)
-            ElseIf a = "Cancel" Then
-                CType(Field(Field(f, "owner"), "cancelButton"), Button).PerformClick()
             Else
+                ' Posted, so that a prompt the dialog opens is answered by a later tick.
                 Dim d = Field(f, "owner")
-                CType(Field(d, "fileNameComboBox"), ComboBox).Text = a
-                CType(Field(d, "openSaveButton"), Button).PerformClick()
+                If a <> "Cancel" Then CType(Field(d, "fileNameComboBox"), ComboBox).Text = a
+                Dim b = CType(Field(d, If(a = "Cancel", "cancelButton", "openSaveButton")), Button)
+                f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
             End If
         Next
     End Sub
