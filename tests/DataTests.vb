@@ -65,4 +65,160 @@ Public Class DataTests
     Private Shared Sub Key(ByVal grid As DataGridView)
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.D1)})
     End Sub
+    <Fact>
+    Public Sub ForeignFileGetsItsMessage()
+        Ui.Run(Sub()
+                   Dim data = Ui.DataFile(2, Rows)
+                   File.WriteAllText(data, "title,2,1,4" & vbCrLf)
+                   Ui.OpenWith(data)
+                   Assert.Equal("本ソフトのUTF-8データファイルとは違います！", Ui.Messages.Last())
+               End Sub)
+    End Sub
+
+    ''' <summary>Opens VarModify from a 変数操作 item and presses 設定 with the answers given.</summary>
+    Private Shared Function Modify(ByVal item As MenuItem, ByVal radios As Integer(), ByVal boxes As String(), ByVal ParamArray answers() As String) As VarModify
+        item.PerformClick()
+        Dim v = Ui.Find(Of VarModify)()
+        For Each r As Integer In radios
+            CType(v.Controls.Find("RadioButton" & r, True)(0), RadioButton).PerformClick()
+        Next
+        For k As Integer = 0 To boxes.Length - 1
+            If boxes(k) IsNot Nothing Then v.Controls.Find("TextBox" & (k + 1), True)(0).Text = boxes(k)
+        Next
+        Ui.Answer(answers)
+        v.Button1.PerformClick()
+        Return v
+    End Function
+
+    <Fact>
+    Public Sub VariableOperationsAndSave()
+        Ui.Run(Sub()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, Rows))
+                   Modify(menu.MenuMod2, {2}, {"1", "2"}, "OK", "No")
+                   Assert.Equal({20.0!, 40.0!, 70.0!, 80.0!}, {Ydata(1, 1), Ydata(2, 1), Ydata(3, 1), Ydata(4, 1)})
+                   Modify(menu.MenuMod3, {2, 3}, {"2", "1"}, "OK", "No")
+                   Assert.Equal({1.0!, 0.0!, 4.0!, 2.0!}, {Xdata(1, 2), Xdata(2, 2), Xdata(3, 2), Xdata(4, 2)})
+                   Modify(menu.MenuMod1, {1, 3}, {Nothing, Nothing, "1", "2"}, "OK", "No")
+                   Assert.Equal({1.0!, 0.0!, 4.0!, 2.0!}, {Xdata(1, 1), Xdata(2, 1), Xdata(3, 1), Xdata(4, 1)})
+                   Dim saved = Path.Combine(Path.GetDirectoryName(UFileA(1)), "saved.dat")
+                   Modify(menu.MenuMod0, {1}, {"1"}, "OK", "Yes", saved, "OK", "OK")
+                   Assert.Equal(0, KdataChange)
+                   DfileInputU(saved)
+                   Assert.Equal({1, 1}, {Nx, Ny})
+                   Assert.Equal({1.0!, 2.0!, 3.0!, 4.0!}, {Xdata(1, 1), Xdata(2, 1), Xdata(3, 1), Xdata(4, 1)})
+                   Assert.Equal(saved, UFileA(1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SwapAcrossXAndY()
+        Ui.Run(Sub()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, Rows))
+                   Modify(menu.MenuMod1, {1, 4}, {Nothing, Nothing, "2", "1"}, "OK", "No")
+                   Assert.Equal({10.0!, 20.0!, 35.0!, 40.0!}, {Xdata(1, 2), Xdata(2, 2), Xdata(3, 2), Xdata(4, 2)})
+                   Assert.Equal({2.0!, 1.0!, 5.0!, 3.0!}, {Ydata(1, 1), Ydata(2, 1), Ydata(3, 1), Ydata(4, 1)})
+                   Assert.Equal(1, KdataChange)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AutomaticOriginShift()
+        Ui.Run(Sub()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, Rows))
+                   ' Number 0 shifts every X so that each runs from 0.1 to 1.1 times its range.
+                   Modify(menu.MenuMod3, {1, 3}, {"0"}, "OK", "No")
+                   Assert.Equal({0.3, 3.3, 0.4, 4.4}, {Xdata(1, 1), Xdata(4, 1), Xdata(2, 2), Xdata(3, 2)}.Select(Function(v) Math.Round(v, 4)))
+                   Modify(menu.MenuMod3, {1, 4}, {"1"}, "OK", "No")
+                   Assert.Equal({3.0, 33.0}, {Ydata(1, 1), Ydata(4, 1)}.Select(Function(v) Math.Round(v, 3)))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub VariableNumberErrors()
+        Ui.Run(Sub()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, Rows))
+                   Dim v = Modify(menu.MenuMod0, {1}, {"0"})
+                   Assert.Equal("変数番号が１未満になっています！", Ui.Messages.Last())
+                   v.TextBox1.Text = "3"
+                   v.Button1.PerformClick()
+                   Assert.Equal("変数番号が大きすぎます！", Ui.Messages.Last())
+                   v.RadioButton2.PerformClick()
+                   v.TextBox1.Text = "1"
+                   v.Button1.PerformClick()
+                   Assert.Equal("1個だけの変数は削除できません！", Ui.Messages.Last())
+                   Assert.False(v.IsDisposed)
+                   Assert.Equal({2, 1, 0}, {Nx, Ny, KdataChange})
+                   v.Close()
+                   Modify(menu.MenuMod2, {1}, {"5", "2"})
+                   Assert.Equal("変数の指定が間違っています。" & vbCrLf & "変数番号が大きすぎます！", Ui.Messages.Last())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesWhatReadsBack()
+        Ui.Run(Sub()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, Rows))
+                   Dim saved = Path.Combine(Path.GetDirectoryName(UFileA(1)), "copy.dat")
+                   Ui.Answer(saved, "OK", "OK")
+                   menu.MenuFile3.PerformClick()
+                   Assert.Equal("データをファイルへ保存しました。", Ui.Messages.Last())
+                   M = 0
+                   DfileInputU(saved)
+                   Assert.Equal({2, 1, 4}, {Nx, Ny, M})
+                   Assert.Equal(Rows.SelectMany(Function(r) r), Enumerable.Range(1, 4).SelectMany(Function(i) {Xdata(i, 1), Xdata(i, 2), Ydata(i, 1)}))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RecentFilesAndBackupOptionSurviveARestart()
+        Ui.Run(Sub()
+                   Dim a = Ui.DataFile(2, Rows)
+                   Dim menu = Ui.OpenWith(a)
+                   ' With the backup option off, reading makes no .bak copy.
+                   menu.MenuItem3.PerformClick()
+                   Dim b = Ui.DataFile(2, Rows)
+                   Ui.Answer(b)
+                   menu.MenuFile0.PerformClick()
+                   Assert.False(File.Exists(Path.ChangeExtension(b, ".bak")))
+                   menu.Dispose()
+                   menu = New RegSupMenu()
+                   menu.Show()
+                   Assert.False(menu.MenuItem3.Checked)
+                   Assert.Equal({"1: " & b, "2: " & a}, {menu.UseFileA1.Text, menu.UseFileA2.Text})
+                   ' The second item opens its file, which goes to the top of the list.
+                   Ui.Answer(a)
+                   menu.UseFileA2.PerformClick()
+                   Assert.Equal(a, Fm)
+                   GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu.UseFileA, {EventArgs.Empty})
+                   Assert.Equal({"1: " & a, "2: " & b}, {menu.UseFileA1.Text, menu.UseFileA2.Text})
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RecentListKeepsSix()
+        Ui.Run(Sub()
+                   DirOpen = Application.StartupPath
+                   For i As Integer = 0 To 6
+                       UFileA(i) = ""
+                   Next
+                   For Each f As String In {"a", "b", "c", "d", "e", "f", "g", "c"}
+                       UFileA(0) = f
+                       UFileAddA()
+                   Next
+                   Assert.Equal({"c", "g", "f", "e", "d", "b"}, UFileA.Skip(1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksWhenDataChanged()
+        Ui.Run(Sub()
+                   Dim menu As New RegSupMenu()
+                   menu.Show()
+                   KdataChange = 1
+                   Ui.Answer("No")
+                   menu.MenuEnd.PerformClick()
+                   Assert.Contains("ファイルが変更されていますが、保存なしでよいですか？", Ui.Messages.Last())
+                   Assert.False(menu.IsDisposed)
+               End Sub)
+    End Sub
 End Class
