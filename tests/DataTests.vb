@@ -198,9 +198,6 @@ Public Class DataTests
     Public Sub RecentListKeepsSix()
         Ui.Run(Sub()
                    DirOpen = Application.StartupPath
-                   For i As Integer = 0 To 6
-                       UFileA(i) = ""
-                   Next
                    For Each f As String In {"a", "b", "c", "d", "e", "f", "g", "c"}
                        UFileA(0) = f
                        UFileAddA()

@@ -28,15 +28,20 @@ Public Class OptimisationTests
         Return found
     End Function
 
+    ''' <summary>Keeps the rest of RegOpt6 as it stands; RegOpt7 runs and asks about RegOpt8.</summary>
+    Private Shared Sub Search(ByVal opt6 As RegOpt6, ByVal evaluate As String)
+        For k As Integer = 1 To 3
+            opt6.Button1.PerformClick()
+        Next
+        Ui.Answer(evaluate)
+        opt6.Button1.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub OptimisationMaximisesTheWeightedSum()
         Ui.Run(Sub()
                    Dim opt6 = ToRegOpt6()
-                   For k As Integer = 1 To 3
-                       opt6.Button1.PerformClick()
-                   Next
-                   Ui.Answer("No")
-                   opt6.Button1.PerformClick()
+                   Search(opt6, "No")
                    Dim ev = Evaluations(Fcalc)
                    Dim start = ev.First(), best = ev.Last()
                    Assert.True(best(0) >= start(0))
@@ -75,11 +80,7 @@ Public Class OptimisationTests
     Public Sub EvaluationAtTypedPoint()
         Ui.Run(Sub()
                    Dim opt6 = ToRegOpt6()
-                   For k As Integer = 1 To 3
-                       opt6.Button1.PerformClick()
-                   Next
-                   Ui.Answer("Yes")
-                   opt6.Button1.PerformClick()
+                   Search(opt6, "Yes")
                    Dim opt8 = Ui.Find(Of RegOpt8)()
                    RegressionTests.Grid(opt8.DataGrid1, {New String() {"2"}, New String() {"4"}}, 1)
                    opt8.Button1.PerformClick()

@@ -79,7 +79,7 @@ Public Class RegressionTests
                    Finish()
                    Dim rfile = Path.ChangeExtension(UFileA(1), ".R2")
                    Dim f = Factors(rfile)
-                   Assert.Equal("2,    2", File.ReadAllLines(rfile)(3).Replace(" ", "").Replace(",", ",    "))
+                   Assert.Equal("2,2", File.ReadAllLines(rfile)(3).Replace(" ", ""))
                    Assert.Equal(1.5, Coefficient(f, 1, 1), 1)
                    Assert.Equal(-0.5, Coefficient(f, 1, 2), 1)
                    Assert.Equal(2.0, Val(File.ReadAllLines(rfile)(8)), 1)

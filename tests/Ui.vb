@@ -61,6 +61,7 @@ Public Module Ui
             File.Delete(Path.Combine(Application.StartupPath, tmp))
         Next
         Fm = "" : Fcalc = "" : KdataChange = 0
+        Array.Clear(UFileA, 0, UFileA.Length)
     End Sub
 
     Public Sub Answer(ByVal ParamArray a() As String)
