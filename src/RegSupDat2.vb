@@ -54,6 +54,8 @@ Partial Public Class RegSupDat2
         Dtx = Dt
 
         DataGrid1.DataSource = Dtx
+        ' Under Mono the AllCells columns are sized by their headers alone when they are bound.
+        DataGrid1.AutoResizeColumns()
         DataGrid1.FirstDisplayedScrollingRowIndex = Inum
         DataGrid1.FirstDisplayedScrollingColumnIndex = Jnum
     End Sub
