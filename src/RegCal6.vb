@@ -1695,13 +1695,14 @@ Public Class RegCal6
 
         Nfact = k1
 
-        ' Ba layout: row 0 holds the intercept (col 4) and the coefficient of determination (col
-        ' 5). Rows 1..Nfact hold kind, variable, parameter or second variable, coefficient,
-        ' contribution and entry rank.
+        ' Ba layout: row 0 holds the constant term (col 4; for Ntype 2 the constant itself, not the
+        ' log that C(0) holds) and the coefficient of determination (col 5). Rows 1..Nfact hold
+        ' kind, variable, parameter or second variable, coefficient, contribution and entry rank.
         ReDim Ba(Nfact, 6)
 
         'Final statistics/coefficients have all been determined, produce real output data
         Ba(0, 4) = C(0) : Ba(0, 5) = D(0)
+        If Ntype = 2 Then Ba(0, 4) = Exp(C(0))
 
         For i = 1 To Nfact
             Ba(i, 1) = L1(i) : Ba(i, 2) = L2(i) : Ba(i, 3) = Rl3(i)
@@ -1830,7 +1831,7 @@ Public Class RegCal6
 
         SwR.WriteLine(Nfact)
 
-        ' C(0) is overwritten in place. Ba(0,4) was copied earlier in ResAdjust.
+        ' C(0) is overwritten in place. ResAdjust has already put the constant itself in Ba(0,4).
         If Ntype = 2 Then C(0) = Exp(C(0))
         S = Str(C(0)) & ", " & Str(D(0))
         SwR.WriteLine(S)

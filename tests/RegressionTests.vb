@@ -83,6 +83,12 @@ Public Class RegressionTests
                    Assert.Equal(1.5, Coefficient(f, 1, 1), 1)
                    Assert.Equal(-0.5, Coefficient(f, 1, 2), 1)
                    Assert.Equal(2.0, Val(File.ReadAllLines(rfile)(8)), 1)
+                   ' 特性値計算結果: number, measured, predicted; the predictions follow the data within its noise.
+                   Dim results = File.ReadAllLines(Fcalc).SkipWhile(Function(l) l <> "特性値計算結果").Skip(2).Take(12)
+                   Assert.All(results, Sub(l)
+                                           Dim v = l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(x) Val(x)).ToArray()
+                                           Assert.InRange(v(2) / v(1), 0.97, 1.03)
+                                       End Sub)
                End Sub)
     End Sub
 
