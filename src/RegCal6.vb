@@ -1712,6 +1712,8 @@ Public Class RegCal6
         Dim Ka1 As Integer, Ka2 As Integer, Ka3 As Integer
 
         'Reset to account for changes in numbering (don't want to waste memory)
+        ' Ie is indexed by variable number from here on, which can exceed its batch size Nn.
+        ReDim Ie(Nx)
 
         For Ka1 = 1 To Nfact
             Ka2 = CInt(Ba(Ka1, 1)) : Ka3 = CInt(Ba(Ka1, 2))

@@ -66,7 +66,7 @@ Module RegSupCom
                         z = CType(xi ^ Rjt, Single)
                     Case 2      '1/X(i)^p
                         If xi = 0 Then
-                            z = 0 : Exit Sub
+                            kh = 0 : Exit Sub
                         End If
                         Call PowerCheck(ic, xi, z)
                         ' Same integer-exponent shortcut as kind 1, inverted; xi is nonzero here.

@@ -181,4 +181,36 @@ Public Class RegressionTests
                    Assert.Contains("全変数の１次因子（普通の重回帰）", report)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub FewSelectedFactorsOnALaterVariable()
+        Ui.Run(Sub()
+                   ' Y1 follows X3; with 選択因子数 1 the batch holds two factors, fewer than the variables.
+                   Dim menu = Ui.OpenWith(Ui.DataFile(3, Rows().Select(Function(r) New Single() {r(1), r(1) * r(1), r(0), r(2)}).ToArray()))
+                   Cal2(menu.MenuRegType0, "1")
+                   Ui.Find(Of RegCal4)().Button1.PerformClick()
+                   Dim form5 = Ui.Find(Of RegCal5)()
+                   form5.RadioButton2.Checked = True
+                   form5.TextBox1.Text = "1"
+                   form5.Button1.PerformClick()
+                   Dim f = Factors(Path.ChangeExtension(UFileA(1), ".R1"))
+                   Assert.Equal(3.0!, f.Single()(1))
+                   Assert.Contains("計算が正常に終了しました", Ui.Messages.Last())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReciprocalFactorNotFormedAtZero()
+        Ui.Run(Sub()
+                   ' Y1 = 2 + 3·X2 + 6/X1 where X1 is not 0; 1/X1 cannot be formed in the first row.
+                   Dim rows = Enumerable.Range(1, 12).Select(Function(i) As Single()
+                                                                 Dim x1 As Single = i - 1, x2 As Single = ((i * 7) Mod 11) + 1
+                                                                 Return New Single() {x1, x2, 2 + 3 * x2 + If(x1 = 0, 0, 6 / x1)}
+                                                             End Function).ToArray()
+                   Dim menu = Ui.OpenWith(Ui.DataFile(2, rows))
+                   Cal2(menu.MenuRegType0, "1")
+                   Finish(1, {New String() {"2", "1", "1"}, New String() {"1", "2", "1"}})
+                   Assert.All(Factors(Path.ChangeExtension(UFileA(1), ".R1")), Sub(r) Assert.Equal(1.0!, r(0)))
+               End Sub)
+    End Sub
 End Class
