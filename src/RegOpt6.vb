@@ -72,7 +72,8 @@ Public Class RegOpt6
                     ' with outputs 10 and 4 give 2*10 + 0.5*4 = 22.
                     ge1 += Ge(jc) * Ydata(i, j)
                 Next jc
-                If i = 1 Then
+                ' The first row in use seeds both extremes; ima stays 0 until then.
+                If ima = 0 Then
                     ima = i
                     imi = i
                     gemax = ge1
@@ -120,16 +121,20 @@ Public Class RegOpt6
         Next i
     End Sub
     Sub VarRange()
-        Dim i, ic, j As Integer
+        Dim i, ic, j, j1 As Integer
         Dim xmn, xmx, x1 As Single
 
+        ' Only rows with Nm above zero count, and the first of them, j1, sets the first minimum
+        ' and maximum.
+        j1 = 1
+        Do While Nm(j1) <= 0
+            j1 += 1
+        Loop
         For i = 1 To Nxuse
             ic = Nv(i)
-            ' Row 1 sets the first minimum and maximum. Rows 2 to M count only where Nm is above
-            ' zero.
-            xmn = Xdata(1, ic)
+            xmn = Xdata(j1, ic)
             xmx = xmn
-            For j = 2 To M
+            For j = j1 + 1 To M
                 If Nm(j) > 0 Then
                     x1 = Xdata(j, ic)
                     If x1 < xmn Then
@@ -145,9 +150,9 @@ Public Class RegOpt6
 
         For i = 1 To Nyuse
             ic = Nvy(i)
-            xmn = Ydata(1, ic)
+            xmn = Ydata(j1, ic)
             xmx = xmn
-            For j = 2 To M
+            For j = j1 + 1 To M
                 If Nm(j) > 0 Then
                     x1 = Ydata(j, ic)
                     If x1 < xmn Then

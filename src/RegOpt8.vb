@@ -50,12 +50,18 @@ Public Class RegOpt8
     Private Sub Button2_Click(ByVal sender As System.Object, _
           ByVal e As System.EventArgs) Handles Button2.Click
 
-        ' Only this button writes the END trailer and closes SwK, so it must stay open between
-        ' calculations.
+        Me.Close()
+
+    End Sub
+
+    Private Sub RegOpt8_FormClosed(ByVal sender As Object, _
+          ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        ' SwK stays open between calculations; closing the form by this button or the title bar
+        ' writes the END trailer and closes it.
         SwK.WriteLine("------------------------------------------------")
         SwK.WriteLine("END")
         SwK.Close()
-        Me.Close()
 
     End Sub
 

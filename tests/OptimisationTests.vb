@@ -1,8 +1,14 @@
 Public Class OptimisationTests
     ''' <summary>Fits Y1 additive and Y2 multiplicative, then opens the optimisation up to RegOpt6.</summary>
-    Private Shared Function ToRegOpt6(Optional ByVal otherR1 As String = Nothing) As RegOpt6
+    Private Shared Function ToRegOpt6(Optional ByVal otherR1 As String = Nothing, Optional ByVal leaveOutRow1 As Boolean = False) As RegOpt6
         Dim menu = Ui.OpenWith(Ui.DataFile(2, RegressionTests.Rows()))
-        RegressionTests.Cal2(menu.MenuRegType0, "1")
+        RegressionTests.Cal2(menu.MenuRegType0, "1", narrowRows:=leaveOutRow1)
+        If leaveOutRow1 Then
+            Dim form3 = Ui.Find(Of RegCal3)()
+            RegressionTests.Grid(form3.DataGrid1, {New String() {"0"}}, 1)
+            Ui.Answer("No")
+            form3.Button1.PerformClick()
+        End If
         RegressionTests.Finish()
         RegressionTests.Cal2(menu.MenuRegType1, "2")
         RegressionTests.Finish()
@@ -77,6 +83,23 @@ Public Class OptimisationTests
     End Sub
 
     <Fact>
+    Public Sub RowLeftOutOfTheFitSeedsNeitherRangeNorStart()
+        Ui.Run(Sub()
+                   Dim opt6 = ToRegOpt6(leaveOutRow1:=True)
+                   opt6.RadioButton2.PerformClick()
+                   opt6.Button1.PerformClick()
+                   ' Row 1 (X1 = 1, X2 = 8) is left out; the X1 range starts at row 2's 2.
+                   Dim t = CType(opt6.DataGrid1.DataSource, DataTable)
+                   Assert.Equal({2.0, 12.0}, {Val(t.Rows(0)(1)), Val(t.Rows(0)(2))})
+                   opt6.Button1.PerformClick()
+                   opt6.Button1.PerformClick()
+                   ' The least Y1 + Y2 among the rows used is row 2's, at X1 = 2, X2 = 4.
+                   t = CType(opt6.DataGrid1.DataSource, DataTable)
+                   Assert.Equal({2.0, 4.0}, {Val(t.Rows(0)(3)), Val(t.Rows(1)(3))})
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EvaluationAtTypedPoint()
         Ui.Run(Sub()
                    Dim opt6 = ToRegOpt6()
@@ -84,7 +107,9 @@ Public Class OptimisationTests
                    Dim opt8 = Ui.Find(Of RegOpt8)()
                    RegressionTests.Grid(opt8.DataGrid1, {New String() {"2"}, New String() {"4"}}, 1)
                    opt8.Button1.PerformClick()
-                   opt8.Button2.PerformClick()
+                   ' Closed from the title bar, the file still gets its END line.
+                   opt8.Close()
+                   Assert.Equal("END", File.ReadAllLines(Path.ChangeExtension(UFileA(1), ".pre")).Last())
                    Dim ev = Evaluations(Path.ChangeExtension(UFileA(1), ".pre"))
                    Assert.Equal({2.0, 4.0}, {ev.Single()(1), ev.Single()(2)})
                    Assert.Equal(10.0, ev.Single()(3), 0)

@@ -60,7 +60,7 @@ Public Module Ui
         For Each tmp As String In {"RegSupMenu.tmp", "RegUFileA.tmp", "RegSuper.tmp"}
             File.Delete(Path.Combine(Application.StartupPath, tmp))
         Next
-        Fm = "" : Fcalc = "" : KdataChange = 0
+        Fm = "" : Fcalc = "" : KdataChange = 0 : KindEval = 0
         Array.Clear(UFileA, 0, UFileA.Length)
     End Sub
 
