@@ -94,6 +94,8 @@ Public Class AnalDat6
         If KfileOK > 0 Then
             If InOut = 0 Then
                 DfileIn()
+                ' A file that could not be read is not added to the recent files.
+                If KfileOK = 0 Then Exit Sub
 
             Else
                 DfileOutU(Fm)

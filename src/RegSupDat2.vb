@@ -140,10 +140,16 @@ Partial Public Class RegSupDat2
         '   開始位置
         JY = DataGrid1.CurrentCell.ColumnIndex
         JX = DataGrid1.CurrentCell.RowIndex
+        ' MDatStore removes the rows marked X1 = -99, so the start moves up by those above it.
+        For i = 0 To DataGrid1.CurrentCell.RowIndex - 1
+            If Val(Dtx.Rows(i).Item(1)) = -99 Then JX = JX - 1
+        Next
         Inum = JX
         Jnum = JY
         '   現在データストア
         Call MDatStore()
+        ' Redrawn so that the snapshot below reads the rows that remain.
+        Call MDataDisp()
 
         NumBase = M - 1
         Nnum = Nx + Ny

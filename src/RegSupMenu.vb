@@ -17,6 +17,12 @@ Public Class RegSupMenu
 
     Private Sub UFileAOpen(ByVal i As Integer)
 
+        ' Unsaved changes are warned of as in MenuFile0_Click, before Fm is replaced.
+        If KdataChange > 0 Then
+            If MsgBox(Fm + "ファイルが変更されていますが、保存なしでよいですか？", MsgBoxStyle.YesNo, "データ変更の警告") <> MsgBoxResult.Yes Then Exit Sub
+            KdataChange = 0
+        End If
+
         ' Fm and InOut are set before AnalDat6 is created, so they are already in place when it
         ' loads; InOut 0 selects reading.
         Fm = UFileA(i)

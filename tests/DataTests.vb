@@ -45,9 +45,15 @@ Public Class DataTests
                    grid.CurrentCell = grid.Item(2, 2)
                    dat2.Button3.PerformClick()
                    Assert.Equal("8", Clipboard.GetText().Trim())
-                   ' X1 = -99 deletes row 2.
+                   ' X1 = -99 deletes row 2; a paste on row 3 then lands on that row, and Cancel puts it back.
                    grid.Rows(1).Cells(1).Value = "-99"
                    Key(grid)
+                   Clipboard.SetText("0" & vbTab & "0")
+                   grid.CurrentCell = grid.Item(1, 2)
+                   dat2.Button4.PerformClick()
+                   Assert.Equal({2, 0, 0}, {M, CInt(Xdata(2, 1)), CInt(Xdata(2, 2))})
+                   dat2.Button5.PerformClick()
+                   Assert.Equal({7.0!, 8.0!, 9.0!}, {Xdata(2, 1), Xdata(2, 2), Ydata(2, 1)})
                    dat2.Button1.PerformClick()
                    Assert.Equal(2, M)
                    dat1 = Ui.Find(Of RegSupDat1)()
@@ -185,8 +191,14 @@ Public Class DataTests
                    menu.Show()
                    Assert.False(menu.MenuItem3.Checked)
                    Assert.Equal({"1: " & b, "2: " & a}, {menu.UseFileA1.Text, menu.UseFileA2.Text})
-                   ' The second item opens its file, which goes to the top of the list.
-                   Ui.Answer(a)
+                   ' With the data changed, it asks first; on Yes the second item opens its file, which
+                   ' goes to the top of the list.
+                   KdataChange = 1
+                   Ui.Answer("No")
+                   menu.UseFileA2.PerformClick()
+                   Assert.Equal(b, Fm)
+                   Assert.Contains("保存なしでよいですか？", Ui.Messages.Last())
+                   Ui.Answer("Yes", a)
                    menu.UseFileA2.PerformClick()
                    Assert.Equal(a, Fm)
                    GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu.UseFileA, {EventArgs.Empty})
