@@ -5,9 +5,6 @@ Imports System.Data
 
 Public Class RegOpt2
 
-    Dim SrK As StreamReader
-
-
     Private Sub RegFile(ByVal kb As Integer)
         Dim Fext, Fxtex, Fxtex0 As String
         Dim Fx As String = ""
@@ -62,30 +59,28 @@ Public Class RegOpt2
     ''' 1..6); nfb must not exceed 20, the bound set by ReDim Be in Load.
     ''' </summary>
     Private Sub RfileIn(ByVal sr As StreamReader, ByVal i As Integer, ByVal nfb As Integer)
-        Dim j, k_RegSup, jt As Integer
+        Dim j, k, jt As Integer
         Dim stx As String
 
         stx = sr.ReadLine
         Dim s() As String = stx.Split(","c)
-        Be(i, 0, 4) = CSng(s(0))       ' 分散分析Fo
-        Be(i, 0, 5) = CSng(s(1))       ' 重相関   
+        Be(i, 0, 4) = CSng(s(0))       ' 定数項
+        Be(i, 0, 5) = CSng(s(1))       ' 寄与率
 
         For j = 1 To nfb
             stx = sr.ReadLine
             Dim s1() As String = stx.Split(","c)
-            For k_RegSup = 1 To 6
-                Be(i, j, k_RegSup) = CSng(s1(k_RegSup - 1))
+            For k = 1 To 6
+                Be(i, j, k) = CSng(s1(k - 1))
             Next
-            With Me
-                ' Each factor row marks the variable in column 2 as used; when the code in column
-                ' 1 is above 6, column 3 holds a second variable that is also marked.
-                It = CInt(Be(i, j, 2))
-                Ie(It) = 1
-                If CInt(Be(i, j, 1)) > 6 Then
-                    jt = CInt(Be(i, j, 3))
-                    Ie(jt) = 1
-                End If
-            End With
+            ' Each factor row marks the variable in column 2 as used; when the code in column
+            ' 1 is above 6, column 3 holds a second variable that is also marked.
+            It = CInt(Be(i, j, 2))
+            Ie(It) = 1
+            If CInt(Be(i, j, 1)) > 6 Then
+                jt = CInt(Be(i, j, 3))
+                Ie(jt) = 1
+            End If
         Next
 
     End Sub
@@ -100,7 +95,6 @@ Public Class RegOpt2
         Next
 
         For i = 1 To Nyuse
-            Dim Nv As Integer = Nvy(i)
             Select Case i
                 Case 1
                     Fy = TextBox1.Text
@@ -136,24 +130,24 @@ Public Class RegOpt2
             ' Overwritten by every file, so the last file's value is the one left after the loop.
             Fm = SrK.ReadLine
             nbx = CInt(SrK.ReadLine)
-            Dim s_RegSup() As String = SrK.ReadLine.Split(","c)
+            Dim s() As String = SrK.ReadLine.Split(","c)
             For j = 1 To nbx
                 ' Nvb is only ever set to 1 here, so across files it collects every variable any
                 ' file marks positive.
-                If CInt(s_RegSup(j - 1)) > 0 Then Nvb(j) = 1
+                If CInt(s(j - 1)) > 0 Then Nvb(j) = 1
             Next
-            s_RegSup = SrK.ReadLine.Split(","c)
-            Kyb = CInt(s_RegSup(0))    ' 目的変数の文字コード
-            Ntype = CInt(s_RegSup(1))  ' 0:測定結果 1:判定結果
+            s = SrK.ReadLine.Split(","c)
+            Kyb = CInt(s(0))    ' 特性値Ｙの番号
+            Ntype = CInt(s(1))  ' 1:加算回帰式 2:乗算回帰式
 
             mx = CInt(SrK.ReadLine)
-            s_RegSup = SrK.ReadLine.Split(","c)
+            s = SrK.ReadLine.Split(","c)
             For j = 1 To mx
-                If CInt(s_RegSup(j - 1)) = 0 Then Nm(j) = 0
+                If CInt(s(j - 1)) = 0 Then Nm(j) = 0
             Next
-            s_RegSup = SrK.ReadLine.Split(","c)
-            Kas = CInt(s_RegSup(0))    ' 分析手法コード
-            Fs = CSng(s_RegSup(1))     ' 説明力的中率（nb<m)または相関係数（nb >=m)
+            s = SrK.ReadLine.Split(","c)
+            Kas = CInt(s(0))    ' 特性値ずれ
+            Fs = CSng(s(1))     ' Ｆ値ＭＩＮ
 
             Nfact = CInt(SrK.ReadLine)
             Kyt(i) = Ntype
