@@ -72,27 +72,27 @@ Public Class RegOpt6
                     ' with outputs 10 and 4 give 2*10 + 0.5*4 = 22.
                     ge1 += Ge(jc) * Ydata(i, j)
                 Next jc
-                ' The first row in use seeds both extremes; ima stays 0 until then.
-                If ima = 0 Then
-                    ima = i
+                ' The first row in use seeds both extremes; imi stays 0 until then.
+                If imi = 0 Then
                     imi = i
-                    gemax = ge1
-                    gemin = ge1
-                ElseIf ge1 < gemax Then
                     ima = i
+                    gemin = ge1
                     gemax = ge1
-                ElseIf ge1 > gemin Then
+                ElseIf ge1 < gemin Then
                     imi = i
                     gemin = ge1
+                ElseIf ge1 > gemax Then
+                    ima = i
+                    gemax = ge1
                 End If
             End If
         Next i
 
-        ' When kindb is 1, the start row is imi; for any other value it is ima.
+        ' When kindb is 1, the start row is ima; for any other value it is imi.
         If kindb = 1 Then
-            ib = imi
-        Else
             ib = ima
+        Else
+            ib = imi
         End If
 
         For jc = 1 To Nxuse
@@ -238,8 +238,7 @@ Public Class RegOpt6
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' KoptSet runs from 3 to 6: one click stores the step on screen, then shows the next one.
         ' After step 6 has been stored, the wizard moves on to RegOpt7.
-        Dim idx As Integer = KoptSet
-        Select Case idx
+        Select Case KoptSet
             Case 3
                 EvalEquaStore()
             Case 4
@@ -252,8 +251,7 @@ Public Class RegOpt6
 
         If KoptSet < 6 Then
             KoptSet = KoptSet + 1
-            idx = KoptSet
-            Select Case idx
+            Select Case KoptSet
                 Case 4
                     XRestDisp()
                 Case 5
@@ -337,8 +335,7 @@ Public Class RegOpt6
     End Sub
 
     Private Sub RadioButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
-        Dim idx As Integer = KoptSet
-        Select Case idx
+        Select Case KoptSet
             Case 5
                 Label3.Visible = False
                 DataGrid1.Visible = False
@@ -352,8 +349,7 @@ Public Class RegOpt6
     End Sub
 
     Private Sub RadioButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.Click
-        Dim idx As Integer = KoptSet
-        If idx = 5 Then
+        If KoptSet = 5 Then
             Dim i, j As Integer
             Dim dt1 As New DataTable
             Dim dr1 As DataRow
