@@ -118,7 +118,7 @@ Module RegSupCom
                         If gmax < g Then
                             kh = 0 : Exit Sub
                         End If
-                        z = CType(xi / xj, Single)
+                        z = xi / xj
                     Case 9      '1/(X(i)*X(j))
                         If xi = 0.0! Or xj = 0.0! Then
                             kh = 0 : Exit Sub
@@ -277,7 +277,7 @@ label2:
         Dim sr As New IO.StreamReader(fxx)
         ' Expects the layout written by DfileOutU: "label,value" header lines, the title on its
         ' own line, one heading line, then rows whose field 0 is the row number.
-        Dim aryTxt() As String = sr.ReadLine().Split(CChar(","))
+        Dim aryTxt() As String = sr.ReadLine().Split(","c)
         If aryTxt(0) <> "プログラム名" Then
             MsgBox("本ソフトのUTF-8データファイルとは違います！", MsgBoxStyle.OkOnly, "データエラー")
             sr.Close() : Exit Sub
@@ -287,17 +287,17 @@ label2:
             sr.Close() : Exit Sub
         End If
         Title = sr.ReadLine()
-        aryTxt = sr.ReadLine().Split(CChar(","))
+        aryTxt = sr.ReadLine().Split(","c)
         Nx = CInt(aryTxt(1))
-        aryTxt = sr.ReadLine().Split(CChar(","))
+        aryTxt = sr.ReadLine().Split(","c)
         Ny = CInt(aryTxt(1))
-        aryTxt = sr.ReadLine().Split(CChar(","))
+        aryTxt = sr.ReadLine().Split(","c)
         M = CInt(aryTxt(1))
         ReDim Xdata(M, Nx)
         ReDim Ydata(M, Ny)
         sr.ReadLine()
         For i = 1 To M
-            aryTxt = sr.ReadLine().Split(CChar(","))
+            aryTxt = sr.ReadLine().Split(","c)
             For j = 1 To Nx
                 Xdata(i, j) = CSng(aryTxt(j))
             Next j
@@ -412,7 +412,7 @@ label2:
                     ' For kinds 7 to 13, field 3 holds the original number of the second variable,
                     ' not an exponent. It is mapped through Nrv and then used as the index into
                     ' Xuse, so DataMake1 receives X(j) in xy.
-                    Rjt = CType(Nrv(CType(Rjt, Integer)), Single)
+                    Rjt = Nrv(CType(Rjt, Integer))
                     xy = Xuse(CType(Rjt, Integer))
                 End If 'x(i), x(j)
                 Call DataMake1(z, xx, xy, yy)
@@ -667,19 +667,19 @@ label2:
         fxx = sr.ReadLine()
         n3 = CType(sr.ReadLine(), Integer)  'Nx
         fmsg = sr.ReadLine()
-        Dim aryTxt() As String = fmsg.Split(CChar(","))
+        Dim aryTxt() As String = fmsg.Split(","c)
         If aryTxt.Length <> n3 Then
             fmsg = "説明変数の数が違います！"
             MsgBox(fmsg, MsgBoxStyle.OkOnly, "データエラー")
             ir = -1 : sr.Close() : Exit Sub
         End If
         fmsg = sr.ReadLine()
-        aryTxt = fmsg.Split(CChar(","))
+        aryTxt = fmsg.Split(","c)
         n1 = CType(aryTxt(0), Integer)  'kobj
         k = CType(aryTxt(1), Integer)
         i = CType(sr.ReadLine(), Integer)  'M
         fmsg = sr.ReadLine()
-        aryTxt = fmsg.Split(CChar(","))
+        aryTxt = fmsg.Split(","c)
         If aryTxt.Length <> i Then
             fmsg = "組の数が違います！"
             MsgBox(fmsg, MsgBoxStyle.OkOnly, "データエラー")
@@ -688,7 +688,7 @@ label2:
         ' The first data row is converted only so that a malformed row fails here; its values are
         ' not used.
         fmsg = sr.ReadLine() '最初の組データ
-        aryTxt = fmsg.Split(CChar(","))
+        aryTxt = fmsg.Split(","c)
         k = CType(aryTxt(0), Integer)
         Dim a As Single = CType(aryTxt(1), Single)
         k = CType(sr.ReadLine(), Integer)   'Ny
@@ -719,11 +719,11 @@ label2:
         Dim timnn As DateTime = Now
         Dim td As Single, sec As Single, min As Single, h As Single
         If ktim > 0 Then
-            td = CType(DateDiff(DateInterval.Second, Timst, timnn), Single)
-            h = CType(Int(td / 3600.0!), Single)
+            td = DateDiff(DateInterval.Second, Timst, timnn)
+            h = Int(td / 3600.0!)
             td = td - h * 3600.0!
-            min = CType(Int(td / 60.0!), Single)
-            sec = CType(Int(td - min * 60.0!), Single)
+            min = Int(td / 60.0!)
+            sec = Int(td - min * 60.0!)
             timn = Str(h) & "h" & Str(min) & "min" & Str(sec) & "s"
         Else
             Timst = timnn
