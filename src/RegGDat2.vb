@@ -38,7 +38,7 @@ Public Class RegGDat2
     End Sub
 
     Private Sub RegGDat2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ix, ik, L, N As Integer
+        Dim ix, ik, N As Integer
         Dim Dtz As New DataTable()
         N = Nxuse - 1
         If Kxp = 0 Then
@@ -47,12 +47,10 @@ Public Class RegGDat2
         Dtz.MinimumCapacity = N - 1
         Dtz.Columns.Add("説明変数", GetType(String))
         Dtz.Columns.Add("固定値", GetType(String))
-        L = 0
         For ix = 1 To Nxuse
             ik = Nv(ix)
             If ik <> Kxg And ik <> Kxp Then
                 Dim R As DataRow = Dtz.NewRow()
-                L += 1
                 R(0) = "X" + LTrim(Str(ik))
                 R(1) = Str(Xuse(ix))
                 Dtz.Rows.Add(R)

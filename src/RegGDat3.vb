@@ -223,7 +223,6 @@ Public Class RegGDat3
             DataMake1(Nd, Xj, Rj, X)
             ' When Nd is 0 the sum stops early, and the partial result is still stored.
             If Nd = 0 Then Exit For
-            C = Ba(jk, 4)
             Xxj += C * X
         Next
         If Ntype = 2 Then Xxj = Math.Exp(Xxj)

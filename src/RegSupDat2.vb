@@ -76,18 +76,18 @@ Partial Public Class RegSupDat2
 
         '   組削除の取扱い
         If Mnum < M Then
-            Dim Xuse(,) As Single '説明変数データ(組数,説明変数ー数)
-            Dim Yuse(,) As Single '特性データ(組数,説明変数ー数)
-            ReDim Xuse(Muse, Nx)
-            ReDim Yuse(Muse, Ny)
+            Dim hxdat(,) As Single '説明変数データ(組数,説明変数ー数)
+            Dim hydat(,) As Single '特性データ(組数,説明変数ー数)
+            ReDim hxdat(Muse, Nx)
+            ReDim hydat(Muse, Ny)
 
             '   現在データのバックアップ
             For i = 1 To Muse
                 For j = 1 To Nx
-                    Xuse(i, j) = Xdata(i, j)
+                    hxdat(i, j) = Xdata(i, j)
                 Next
                 For j = 1 To Ny
-                    Yuse(i, j) = Ydata(i, j)
+                    hydat(i, j) = Ydata(i, j)
                 Next
             Next
             '   現在データの領域再編成と復元...X1=-99で削除データをパス
@@ -95,13 +95,13 @@ Partial Public Class RegSupDat2
             ReDim Ydata(Mnum, Ny)
             Mnum = 0
             For i = 1 To Muse
-                If Xuse(i, 1) <> -99 Then
+                If hxdat(i, 1) <> -99 Then
                     Mnum = Mnum + 1
                     For j = 1 To Nx
-                        Xdata(Mnum, j) = Xuse(i, j)
+                        Xdata(Mnum, j) = hxdat(i, j)
                     Next
                     For j = 1 To Ny
-                        Ydata(Mnum, j) = Yuse(i, j)
+                        Ydata(Mnum, j) = hydat(i, j)
                     Next
 
                 End If
