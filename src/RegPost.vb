@@ -70,7 +70,7 @@ Public Class RegPost
         Dim i, n, n1, j, jx1, jx2 As Integer
         'データ読み込み ファイル名
         Fm = sr.ReadLine()
-        'データ読み込み nvb(i)のビン数（０ならば除く）
+        'データ読み込み 説明変数の数とnvb(i)（０ならば除く）
         n = sr.ReadLine()
         data = sr.ReadLine.Split(","c)
         For i = 1 To n
@@ -81,7 +81,7 @@ Public Class RegPost
         Kyb = data(0)
         Ntype = data(1)
         n1 = sr.ReadLine
-        'データ読み込み から nm(i),i=1,n1までの変数づもの番号
+        'データ読み込み データ組の数とnm(i),i=1,n1（０ならば除く）
         data = sr.ReadLine.Split(","c)
         For i = 1 To n1
             Nm(i) = data(i - 1)
